@@ -30,7 +30,8 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragEnter
         Dim p As New System.Diagnostics.Process
         With p.StartInfo
             'ファイル名を指定する
-            .FileName = GetAppPath() & "\tempbat.bat"
+            .FileName = "cmd.exe"
+            .Arguments = "/c """ & GetAppPath() & "\tempbat.bat"""
             'シェル機能を使用しないようにする
             .UseShellExecute = False
             'コンソール・ウィンドウを開かない
@@ -136,7 +137,7 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragDrop
             If CheckBox4.Checked = True AndAlso (RadioButton3.Checked Or RadioButton5.Checked = True) Then
                 System.Diagnostics.Process.Start( _
                Environment.GetFolderPath(Environment.SpecialFolder.System) _
-             + "\notepad.exe", temp)
+             + "\notepad.exe", """" & temp & """")
             End If
             If CheckBox5.Checked = True Then
 
@@ -209,8 +210,8 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragDrop
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim amp As String
-        Dim pan As String
+        Dim amp As String = If(CheckBox1.Checked, "amp=100 ", "")
+        Dim pan As String = If(CheckBox2.Checked, "pan=0", "")
 
         If System.IO.File.Exists(GetAppPath() & "\cfgforsf.exe") = False Then
             If MsgBox("このソフトは、Cfg For Soundfont（cfgforsf.exe)が無いと動作しません。" & vbCrLf & _
@@ -274,7 +275,7 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragDrop
             If CheckBox4.Checked = True AndAlso (RadioButton3.Checked Or RadioButton5.Checked = True) Then
                 System.Diagnostics.Process.Start( _
                                 Environment.GetFolderPath(Environment.SpecialFolder.System) _
-                              + "\notepad.exe", temp)
+                              + "\notepad.exe", """" & temp & """")
 
             End If
             If CheckBox3.Checked = True Then
