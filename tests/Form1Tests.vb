@@ -72,8 +72,8 @@ Public Class Form1Tests
         Return File.ReadAllLines(Path.Combine(If(dir, appDir), name), Text.Encoding.GetEncoding(932))
     End Function
 
-    ' Runs App.exe as a process of its own with this Settings.ini and these arguments, and
-    ' returns its standard output once it has ended.
+    ' Runs App.exe as a process of its own with these arguments and a Settings.ini of these lines,
+    ' separated by spaces, and returns its standard output once it has ended.
     Private Function RunApp(ByVal settings As String, ByVal ParamArray args() As String) As String
         File.WriteAllText(Path.Combine(appDir, "Settings.ini"), settings.Replace(" ", vbCrLf))
         Dim info As New ProcessStartInfo(Path.Combine(appDir, "App.exe"), """" & String.Join(""" """, args) & """")

@@ -35,7 +35,9 @@ Module Cfgforsf
     ' leaving out the terminal record.
     Private Function ReadPresets(ByVal path As String) As List(Of Integer())
         Using r As New BinaryReader(File.OpenRead(path), Encoding.ASCII)
-            If FourCC(r) <> "RIFF" OrElse r.ReadUInt32() < 4 OrElse FourCC(r) <> "sfbk" Then
+            Dim riff As String = FourCC(r)
+            r.ReadUInt32()
+            If riff <> "RIFF" OrElse FourCC(r) <> "sfbk" Then
                 Throw New InvalidDataException("not a SoundFont 2 file")
             End If
             Do While r.BaseStream.Position + 8 <= r.BaseStream.Length
