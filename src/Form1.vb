@@ -18,7 +18,7 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragEnter
         Dim sw As New System.IO.StreamWriter(GetAppPath() & "\tempbat.bat", False, System.Text.Encoding.GetEncoding(932))
         ' The converter runs with the application folder as its working directory, so its .cfg
         ' output lands there, and the reader below opens it from that folder.
-        sw.WriteLine("cd " & GetAppPath() & "\")
+        sw.WriteLine("cd /d " & GetAppPath() & "\")
         ' Percent signs are doubled because cmd would otherwise expand them as variables inside
         ' the batch file. The output name is the dropped file's name with .cfg, so piano.sf2
         ' becomes piano.cfg.
@@ -327,11 +327,12 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragDrop
     End Sub
 
     Private Sub CheckBox4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox4.CheckedChanged
-        ' These controls are flipped, not assigned. This stays correct only because the designer
-        ' starts them disabled while CheckBox4 is unchecked, and each change of the check flips
-        ' them once.
-        TextBox2.Enabled = Not TextBox2.Enabled
-        Button2.Enabled = Not Button2.Enabled
+        ' The path box and its button follow the check, and stay off while option 3 is chosen.
+        ' The option buttons are flipped, not assigned. This stays correct only because the
+        ' designer starts them disabled while CheckBox4 is unchecked, and each change of the
+        ' check flips them once.
+        TextBox2.Enabled = CheckBox4.Checked And Not RadioButton3.Checked
+        Button2.Enabled = CheckBox4.Checked And Not RadioButton3.Checked
         RadioButton3.Enabled = Not RadioButton3.Enabled
         RadioButton4.Enabled = Not RadioButton4.Enabled
         RadioButton5.Enabled = Not RadioButton5.Enabled

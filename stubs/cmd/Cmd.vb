@@ -1,5 +1,5 @@
 ' A stand-in for Windows' command interpreter cmd.exe, which this machine lacks. It runs
-' "cmd /c FILE" for the batch files that CreateCFG writes: "cd DIR\" changes the current folder,
+' "cmd /c FILE" for the batch files that CreateCFG writes: "cd /d DIR\" changes the current folder,
 ' and any other line runs PROGRAM.exe from the current folder with its quoted arguments, "%%"
 ' read as "%". It returns the last program's exit code.
 Imports System.IO
@@ -16,7 +16,7 @@ Module Cmd
         For Each line As String In File.ReadAllLines(args(1), Encoding.GetEncoding(932))
             line = line.Trim()
             If line.StartsWith("cd ", StringComparison.OrdinalIgnoreCase) Then
-                Directory.SetCurrentDirectory(line.Substring(3).Trim().TrimEnd("\"c))
+                Directory.SetCurrentDirectory(Regex.Replace(line.Substring(3), "^\s*/d\s", "", RegexOptions.IgnoreCase).Trim().TrimEnd("\"c))
             ElseIf line <> "" Then
                 Dim words As New List(Of String)
                 For Each m As Match In Regex.Matches(line.Replace("%%", "%"), """([^""]*)""|(\S+)")
