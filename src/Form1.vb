@@ -110,7 +110,7 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragEnter
             System.Reflection.Assembly.GetExecutingAssembly().Location)
 
     End Function
-    Private Sub Label11_DragDrop(ByVal sender As Object, ByVal e As _
+    Private Sub Label1_DragDrop(ByVal sender As Object, ByVal e As _
 System.Windows.Forms.DragEventArgs) Handles Label1.DragDrop
         ' The clipboard text is rebuilt per drop, so it lists only this drop's files.
         clip = Nothing
