@@ -1,7 +1,7 @@
 Imports System.Text
 
 Public Class Form1
-    Dim b As Boolean
+    Dim loaded As Boolean
     Dim clip As String
     Private Sub Label1_DragEnter(ByVal sender As Object, ByVal e As _
 System.Windows.Forms.DragEventArgs) Handles Label1.DragEnter
@@ -193,16 +193,16 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragDrop
     End Sub
 
     Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
-        ' While b is False, Form1_Load is still restoring settings. Skipping here leaves the
+        ' While loaded is False, Form1_Load is still restoring settings. Skipping here leaves the
         ' enabled state to CheckBox4's handler.
-        If b = True Then
+        If loaded = True Then
             TextBox2.Enabled = False
             Button2.Enabled = False
         End If
     End Sub
 
     Private Sub RadioButton4_5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged, RadioButton5.CheckedChanged
-        If b = True Then
+        If loaded = True Then
             TextBox2.Enabled = True
             Button2.Enabled = True
         End If
@@ -301,7 +301,7 @@ System.Windows.Forms.DragEventArgs) Handles Label1.DragDrop
         End If
         ' This is set last, so the radio-button events raised while loading settings leave
         ' TextBox2 and Button2 alone.
-        b = True
+        loaded = True
     End Sub
 
     Private Sub Form1_UnLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosed
